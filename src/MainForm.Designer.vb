@@ -37,7 +37,6 @@ Partial Class MainForm
         Me.txtCommand.BackColor = System.Drawing.Color.White
         Me.txtCommand.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.txtCommand.ContextMenu = Me.cmnuDummy
-        Me.txtCommand.Dock = System.Windows.Forms.DockStyle.Fill
         Me.txtCommand.ForeColor = System.Drawing.Color.Black
         Me.txtCommand.Location = New System.Drawing.Point(0, 0)
         Me.txtCommand.MaxLength = 350

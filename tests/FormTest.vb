@@ -1,0 +1,76 @@
+Imports System.IO
+Imports System.Reflection
+Imports Microsoft.Win32
+
+''' <summary>
+''' Each test starts with an empty settings key and no Commands folder, shows MainForm as Sub Main
+''' creates it, and drives txtCommand's KeyUp as typed keys do. A timer answers what the code opens
+''' modally: a message box is closed and its text kept in Messages, a dialog goes to OnDialog.
+''' </summary>
+Public MustInherit Class FormTest
+    Implements IDisposable
+
+    Protected ReadOnly CommandsDir As String = Path.Combine(Application.StartupPath, "Commands")
+    Protected ReadOnly HistoryFile As String = Path.Combine(CommandsDir, "cmds.txt")
+    Protected ReadOnly Messages As New List(Of String)
+    Protected OnDialog As Action(Of Form)
+    Protected Main As MainForm
+    Private WithEvents Watch As New Timer With {.Interval = 50}
+
+    Protected Sub New()
+        Registry.CurrentUser.DeleteSubKeyTree("Software\FenvoRio", False)
+        If Directory.Exists(CommandsDir) Then Directory.Delete(CommandsDir, True)
+        Watch.Start()
+    End Sub
+
+    Protected Function Settings() As RegistryKey
+        Return Registry.CurrentUser.CreateSubKey("Software\FenvoRio\Fixed Run Dialog")
+    End Function
+
+    Protected Sub StartMain()
+        If Main IsNot Nothing Then Main.Dispose()
+        Main = New MainForm
+        Main.Show()
+        Application.DoEvents()
+    End Sub
+
+    Protected Sub Press(ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.txtCommand, New Object() {New KeyEventArgs(key)})
+    End Sub
+
+    Protected Sub Enter(ByVal text As String)
+        Main.txtCommand.Text = text
+        Press(Keys.Enter)
+    End Sub
+
+    Protected Function History() As String()
+        Return File.ReadAllText(HistoryFile).Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    Protected Shared Sub WaitFor(ByVal madeFile As String)
+        For i As Integer = 1 To 100
+            If File.Exists(madeFile) Then Exit Sub
+            Threading.Thread.Sleep(50)
+        Next
+        Assert.True(File.Exists(madeFile), madeFile & " was not made")
+    End Sub
+
+    Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watch.Tick
+        Dim open As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f IsNot Main AndAlso f.Visible)
+        If open Is Nothing Then Exit Sub
+        Dim text As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+        If text IsNot Nothing Then
+            Messages.Add(CStr(text.GetValue(open)))
+            open.Close()
+        ElseIf OnDialog IsNot Nothing Then
+            ' Run after this tick, so that a message box the reply opens is answered in turn.
+            open.BeginInvoke(OnDialog, open)
+            OnDialog = Nothing
+        End If
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Watch.Dispose()
+        If Main IsNot Nothing Then Main.Dispose()
+    End Sub
+End Class
