@@ -250,6 +250,7 @@ Public Class MainForm
             ' Appends in UTF-8. A write error is swallowed, yet the command is still added to the
             ' in-memory list below.
             sw = New StreamWriter(Application.StartupPath & "\Commands\cmds.txt", True, System.Text.Encoding.UTF8)
+            sw.NewLine = vbCrLf
             sw.WriteLine(cmd)
         Catch ex As Exception
         Finally
@@ -400,6 +401,7 @@ Public Class MainForm
                 End If
 
                 sw = New StreamWriter(Application.StartupPath & "\Commands\cmds.txt", False, System.Text.Encoding.UTF8)
+                sw.NewLine = vbCrLf
 
                 For Each c As String In cmds
                     ' Empty pieces from the split are not written back.

@@ -194,6 +194,7 @@ Public Class OptionsForm
             ' The history file is overwritten with only the checked entries. A write failure is
             ' ignored.
             hwStreamWrite = New StreamWriter(Application.StartupPath & "\Commands\cmds.txt", False, System.Text.Encoding.UTF8)
+            hwStreamWrite.NewLine = vbCrLf
             sEnum = lstHistory.CheckedItems.GetEnumerator
             Do While sEnum.MoveNext
                 sEnabled = sEnum.Current

@@ -16,6 +16,8 @@ Public MustInherit Class FormTest
     Protected OnDialog As Action(Of Form)
     Protected Main As MainForm
     Private WithEvents Watch As New Timer With {.Interval = 50}
+    Private ReadOnly Answered As New HashSet(Of Form)
+    Private Failure As Exception
 
     Protected Sub New()
         Registry.CurrentUser.DeleteSubKeyTree("Software\FenvoRio", False)
@@ -56,21 +58,32 @@ Public MustInherit Class FormTest
     End Sub
 
     Private Sub Watch_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles Watch.Tick
-        Dim open As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f IsNot Main AndAlso f.Visible)
+        Dim open As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f IsNot Main AndAlso f.Visible AndAlso Not Answered.Contains(f))
         If open Is Nothing Then Exit Sub
+        Answered.Add(open)
         Dim text As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
         If text IsNot Nothing Then
             Messages.Add(CStr(text.GetValue(open)))
             open.Close()
-        ElseIf OnDialog IsNot Nothing Then
-            ' Run after this tick, so that a message box the reply opens is answered in turn.
-            open.BeginInvoke(OnDialog, open)
-            OnDialog = Nothing
+            Exit Sub
         End If
+        ' Run after this tick, so that a message box the reply opens is answered in turn. A failed
+        ' or missing reply closes the dialog and fails the test.
+        Dim reply As Action(Of Form) = OnDialog
+        OnDialog = Nothing
+        open.BeginInvoke(New MethodInvoker(Sub()
+                                               Try
+                                                   reply(open)
+                                               Catch ex As Exception
+                                                   Failure = ex
+                                                   open.Close()
+                                               End Try
+                                           End Sub))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Watch.Dispose()
         If Main IsNot Nothing Then Main.Dispose()
+        If Failure IsNot Nothing Then Throw New Exception("Answering a dialog failed", Failure)
     End Sub
 End Class
