@@ -574,7 +574,7 @@ Public Class MainForm
                             Me.Opacity = CType(_regMain.GetValue("Opacity", 100), Integer) / 100
 
                             _ShowLabel = CType(_regMain.GetValue("FRLabel", True), Boolean)
-                            _LabelText = CStr(_regMain.GetValue("FRLabelText", "Fixed Run v" & Application.ProductVersion.Replace(".0.0", "ß")))
+                            _LabelText = CStr(_regMain.GetValue("FRLabelText", "Fixed Run Dialog v" & Application.ProductVersion.Replace(".0.0", "ß")))
                             If _LabelText.StartsWith("Fixed Run Dialog v") Then
                                 _LabelText = "Fixed Run Dialog v" & Application.ProductVersion.Replace(".0.0", "ß")
                             End If
