@@ -4,14 +4,16 @@ Imports Microsoft.Win32
 
 ''' <summary>
 ''' Each test starts with an empty settings key and no Commands folder, shows MainForm as Sub Main
-''' creates it, and drives txtCommand's KeyUp as typed keys do. A timer answers what the code opens
+''' creates it, and drives txtCommand's events as input does. A timer answers what the code opens
 ''' modally: a message box is closed and its text kept in Messages, a dialog goes to OnDialog.
 ''' </summary>
 Public MustInherit Class FormTest
     Implements IDisposable
 
+    Protected Shared ReadOnly VersionLabel As String = "Fixed Run Dialog v" & Application.ProductVersion.Replace(".0.0", "ß")
     Protected ReadOnly CommandsDir As String = Path.Combine(Application.StartupPath, "Commands")
     Protected ReadOnly HistoryFile As String = Path.Combine(CommandsDir, "cmds.txt")
+    Protected ReadOnly Scratch As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))).FullName
     Protected ReadOnly Messages As New List(Of String)
     Protected OnDialog As Action(Of Form)
     Protected Main As MainForm
@@ -36,17 +38,31 @@ Public MustInherit Class FormTest
         Application.DoEvents()
     End Sub
 
+    Protected Sub Raise(ByVal onEvent As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(onEvent, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.txtCommand, New Object() {e})
+    End Sub
+
     Protected Sub Press(ByVal key As Keys)
-        GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Main.txtCommand, New Object() {New KeyEventArgs(key)})
+        Raise("OnKeyUp", New KeyEventArgs(key))
+    End Sub
+
+    ''' <summary>Leaves the text as typing does, with the caret at its end.</summary>
+    Protected Sub Type(ByVal text As String)
+        Main.txtCommand.Text = text
+        Main.txtCommand.Select(text.Length, 0)
     End Sub
 
     Protected Sub Enter(ByVal text As String)
-        Main.txtCommand.Text = text
+        Type(text)
         Press(Keys.Enter)
     End Sub
 
     Protected Function History() As String()
         Return File.ReadAllText(HistoryFile).Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+    End Function
+
+    Protected Function Shortcut(ByVal name As String) As String
+        Return File.ReadAllText(Path.Combine(CommandsDir, name & ".lnk"))
     End Function
 
     Protected Shared Sub WaitFor(ByVal madeFile As String)
@@ -83,7 +99,12 @@ Public MustInherit Class FormTest
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Watch.Dispose()
+        ' A dialog that the code leaves undisposed must go before the form that owns it.
+        For Each dialog As Form In Answered
+            dialog.Dispose()
+        Next
         If Main IsNot Nothing Then Main.Dispose()
+        Directory.Delete(Scratch, True)
         If Failure IsNot Nothing Then Throw New Exception("Answering a dialog failed", Failure)
     End Sub
 End Class

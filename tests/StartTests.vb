@@ -14,7 +14,7 @@ Public Class StartTests
 
     <Fact>
     Public Sub AddedCommandRunsItsTargetByName()
-        Dim made As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Dim made As String = Path.Combine(Scratch, "made")
         StartMain()
         Enter("$Add t /bin/sh -c touch\ " & made)
         Enter("t")
