@@ -384,6 +384,7 @@ Public Class OptionsForm
     Private Sub txtKey_TextChanged(ByVal sender As Object, _
             ByVal e As System.EventArgs) Handles txtKey.TextChanged
         If _FinishedLoading Then
+            _ChangedSettings = True
             UpdateHotkeyLabel()
         End If
     End Sub

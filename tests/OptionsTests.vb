@@ -68,6 +68,16 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
+    Public Sub OkSavesAHotkeyWhoseOnlyChangeIsItsKey()
+        StartMain()
+        Options(Sub(o)
+                    o.txtKey.Text = "X"
+                    o.btnOK.PerformClick()
+                End Sub)
+        Assert.Equal(88, Settings().GetValue("HotKey"))
+    End Sub
+
+    <Fact>
     Public Sub CancelWritesNothingButResetPositionIsWrittenAtOnce()
         Settings().SetValue("PosX", 100)
         Settings().SetValue("PosY", 90)
