@@ -44,9 +44,9 @@ Public Class AddShortcut
         wshCommand.IconLocation = Application.ExecutablePath
         wshCommand.TargetPath = txtPath.Text
         wshCommand.WorkingDirectory = txtWorkingDir.Text
-        ' The combo items run Normal, Minimized, Maximized, so indexes 0, 1, 2 are saved as 1, 2,
-        ' 3. Reordering the items changes the saved values.
-        wshCommand.WindowStyle = cboWindowStyle.SelectedIndex + 1
+        ' The combo items run Normal, Minimized, Maximized, so indexes 0, 1, 2 are saved as the
+        ' shortcut window styles 1, 7, 3. Reordering the items changes the saved values.
+        wshCommand.WindowStyle = CInt(Choose(cboWindowStyle.SelectedIndex + 1, 1, 7, 3))
         wshCommand.Arguments = txtArguments.Text
         wshCommand.Save()
         Close()

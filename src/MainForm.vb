@@ -164,8 +164,10 @@ Public Class MainForm
         If _ShowLabel = True Then
             g = Me.CreateGraphics
             ' The label starts at x = -3 and overlaps the bottom 3 px of the panel.
-            g.DrawString(_LabelText, New Font("Verdana", 7, FontStyle.Regular, GraphicsUnit.Point), New SolidBrush(Color.Black), -3, pnlMain.Size.Height - 3)
+            Dim f As New Font("Verdana", 7, FontStyle.Regular, GraphicsUnit.Point)
+            g.DrawString(_LabelText, f, Brushes.Black, -3, pnlMain.Size.Height - 3)
             g.Dispose()
+            f.Dispose()
         Else
             g = Me.CreateGraphics
             ' Clearing to BackColor makes the label area transparent, because BackColor is the
@@ -364,8 +366,9 @@ Public Class MainForm
     End Sub
 
     Private Sub DeleteCommand(ByVal cmd As String)
-        ' Strips "$Delete" plus one separator, so "$Delete notes" leaves "notes".
-        cmd = cmd.Substring(8, cmd.Length - 8)
+        ' Strips "$Delete" plus one separator, so "$Delete notes" leaves "notes" and "$Delete"
+        ' alone leaves "".
+        cmd = cmd.Substring(Math.Min(8, cmd.Length))
 
         ' A shortcut of that name wins. The history file is only searched when no such .lnk
         ' exists.
@@ -422,16 +425,17 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Splits the text into program and arguments. "C:\a b\x.exe" -y gives the quoted program and
-    ''' "-y", because the closing quote and one space are skipped. "notepad a.txt" gives "notepad"
+    ''' Splits the text into program and arguments. "C:\a b\x.exe" -y gives the program C:\a b\x.exe
+    ''' without its quotes and "-y", because the closing quote and one space are skipped; with
+    ''' nothing after the closing quote the arguments are empty. "notepad a.txt" gives "notepad"
     ''' and "a.txt".
     ''' </summary>
     Private Sub ExecuteCommand(ByVal cmd As String)
         Try
             Dim dBin As String, dArgs As String, proc As Process, pInfo As New ProcessStartInfo
             If cmd.StartsWith("""") Then
-                dBin = cmd.Substring(0, cmd.IndexOf(CChar(""""), 1) + 1)
-                dArgs = cmd.Substring(cmd.IndexOf(CChar(""""), 1) + 2)
+                dBin = cmd.Substring(1, cmd.IndexOf(CChar(""""), 1) - 1)
+                dArgs = cmd.Substring(Math.Min(cmd.IndexOf(CChar(""""), 1) + 2, cmd.Length))
             ElseIf cmd.IndexOf(CChar(" ")) > 0 Then
                 dBin = cmd.Split(CType(" ", Char))(0)
                 dArgs = cmd.Substring(cmd.IndexOf(CChar(" ")) + 1)
@@ -513,6 +517,8 @@ Public Class MainForm
                     ' *** Exit If $Exit Command
 
                     If txtCommand.Text.Length > 4 AndAlso String.Compare("$Exit", txtCommand.Text, True) = 0 Then
+                        ' End raises no Closing, so the hotkey and its atom are released first.
+                        UnregisterGlobalHotKey()
                         End
 
                         ' *** Show About box if $About
@@ -606,7 +612,11 @@ Public Class MainForm
 
                         proc = New Process
                         proc.StartInfo = pInfo
-                        proc.Start()
+                        Try
+                            proc.Start()
+                        Catch ex As Exception
+                            MsgBox(ex.Message, MsgBoxStyle.Critical)
+                        End Try
                     Else
                         MsgBox("Invalid Fixed Run System Command!" & vbNewLine & "Type $OPTIONS for options and usage instructions.", MsgBoxStyle.Exclamation, "Fixed Run Dialog Error")
                     End If
@@ -693,8 +703,9 @@ Public Class MainForm
                         txtCommand.Text = cmd
                     Else
                         ' Takes the entry after the first match. Past the end of the list, the
-                        ' index exception clears the box.
+                        ' index exception clears the box, and so does an entry starting with "$".
                         txtCommand.Text = CType(cmds.Item(cmds.IndexOf(cmd) + 1), String)
+                        If txtCommand.Text.StartsWith("$") Then txtCommand.Text = ""
                     End If
                 Catch
                     txtCommand.Text = ""

@@ -156,9 +156,14 @@ Public Class OptionsForm
             ' value for letters: "z" gives 90, which is Keys.Z.
             _regMain.SetValue("HotKey", Asc(txtKey.Text.ToUpper))
         Else
-            ' Function keys are typed as "F1" to "F12". The digits plus 111 give the Keys value,
-            ' since Keys.F1 is 112: "F5" gives 5 + 111 = 116, which is Keys.F5.
-            _regMain.SetValue("HotKey", CInt(txtKey.Text.Substring(1)) + 111)
+            ' Longer text is a Keys name, as Load shows it: "F5" gives Keys.F5, 116, and a digit
+            ' key shown as "D5" stays Keys.D5. Empty or unknown text leaves the stored key.
+            Try
+                _regMain.SetValue("HotKey", CInt([Enum].Parse(GetType(Keys), txtKey.Text, True)))
+            Catch
+                MsgBox("The entered key for the hotkey is invalid. The key is not altered.", _
+                        MsgBoxStyle.Information)
+            End Try
         End If
         If chkCtrl.Checked Then iHotModifier = iHotModifier Or MOD_CONTROL
         If chkAlt.Checked Then iHotModifier = iHotModifier Or MOD_ALT

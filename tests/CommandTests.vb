@@ -21,6 +21,15 @@ Public Class CommandTests
         Assert.Equal(New String() {"Please enter the name for this command.", "Please select a target for the command."}, Messages)
         Assert.Equal(0, writtenBefore)
         Assert.Contains("# WindowStyle=3" & vbLf, Shortcut("t"))
+        OnDialog = Sub(f)
+                       Dim add As AddShortcut = DirectCast(f, AddShortcut)
+                       add.txtCmdName.Text = "m"
+                       add.txtPath.Text = "/bin/true"
+                       add.cboWindowStyle.SelectedIndex = 1
+                       add.btnOK.PerformClick()
+                   End Sub
+        Enter("$Add")
+        Assert.Contains("# WindowStyle=7" & vbLf, Shortcut("m"))
     End Sub
 
     <Fact>
@@ -42,6 +51,7 @@ Public Class CommandTests
         Enter("$Add t /bin/true")
         Enter("$Delete t")
         Assert.False(File.Exists(Path.Combine(CommandsDir, "t.lnk")))
+        Enter("$Delete")
         Enter("$Delete t")
         Assert.Equal("This command was not found in your history or user defined command list.", Assert.Single(Messages))
     End Sub
@@ -54,5 +64,8 @@ Public Class CommandTests
         Assert.Equal(2, Messages.Count)
         Assert.StartsWith(VersionLabel & vbNewLine, Messages(0))
         Assert.StartsWith("Invalid Fixed Run System Command!", Messages(1))
+        ' Where the shell cannot open Readme.txt, $Help reports it and the box goes on.
+        Enter("$Help")
+        Assert.Equal("", Main.txtCommand.Text)
     End Sub
 End Class

@@ -19,8 +19,13 @@ Public Class HistoryTests
         StartMain()
         Enter(A)
         WaitFor(Path.Combine(Scratch, "a"))
+        Enter("""/bin/true""")
         Enter("no-such-program")
-        Assert.Equal(New String() {A}, History())
+        Assert.Equal(New String() {A, """/bin/true"""}, History())
+        ' A quoted entry sorts before the $ commands, and Down must not step into them.
+        Press(Keys.Down)
+        Press(Keys.Down)
+        Assert.Equal("", Main.txtCommand.Text)
         Assert.StartsWith("The entered command was not recognized", Assert.Single(Messages))
     End Sub
 

@@ -68,13 +68,27 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
-    Public Sub OkSavesAHotkeyWhoseOnlyChangeIsItsKey()
+    Public Sub OkSavesAHotkeyWhoseOnlyChangeIsItsKeyAndKeepsOrRefusesItByName()
         StartMain()
         Options(Sub(o)
                     o.txtKey.Text = "X"
                     o.btnOK.PerformClick()
                 End Sub)
         Assert.Equal(88, Settings().GetValue("HotKey"))
+
+        ' A digit key comes back as "D5", and another change must not turn it into F5.
+        Settings().SetValue("HotKey", 53)
+        Options(Sub(o)
+                    o.chkOnTop.Checked = True
+                    o.btnOK.PerformClick()
+                End Sub)
+        Assert.Equal(53, Settings().GetValue("HotKey"))
+        Options(Sub(o)
+                    o.txtKey.Text = ""
+                    o.btnOK.PerformClick()
+                End Sub)
+        Assert.StartsWith("The entered key for the hotkey is invalid.", Assert.Single(Messages))
+        Assert.Equal(53, Settings().GetValue("HotKey"))
     End Sub
 
     <Fact>
