@@ -67,8 +67,8 @@ Public Class OptionsForm
         UpdateFontLabel()
 
         exHotkey = _regMain.GetValue("HotKey", Keys.Z)
-        ' The default of 8 is MOD_WIN alone, matching the designer's "[Windows] + Z".
-        iHotModifier = _regMain.GetValue("HotModifier", 8)
+        ' The default is MOD_WIN alone, matching the designer's "[Windows] + Z".
+        iHotModifier = _regMain.GetValue("HotModifier", MOD_WIN)
         Try
             ' Keys.ToString yields "Z" or "F12", the same forms that ApplySettings parses back.
             txtKey.Text = exHotkey.ToString
