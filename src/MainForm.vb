@@ -64,7 +64,7 @@ Public Class MainForm
 
             ' RegisterHotKey returns zero on failure, for example when the key combination is
             ' already taken.
-            If RegisterHotKey(Me.Handle, hotkeyID, CInt(modifiers), CInt(hotkey)) = 0 Then
+            If RegisterHotKey(Me.Handle, hotkeyID, modifiers, CInt(hotkey)) = 0 Then
                 Throw New Exception("Unable to register hotkey. Error code: " & Marshal.GetLastWin32Error().ToString)
             End If
         Catch ex As Exception
@@ -464,7 +464,6 @@ Public Class MainForm
             ' Any failure above falls back to treating the whole text as the name of a shortcut in
             ' Commands.
             Try
-                Dim proc As New Process
                 Process.Start(Application.StartupPath & "\Commands\" & txtCommand.Text & ".lnk")
             Catch ex2 As Exception
                 MsgBox("The entered command was not recognized as a Fixed Run System command, a Windows executable or a defined shortcut." & vbNewLine & vbNewLine & "To add a new user defined command, type $ADD and follow the instructions. ", MsgBoxStyle.Exclamation)

@@ -40,7 +40,7 @@ Public Class OptionsForm
 
         Dim srRead As StreamReader
         Dim exHotkey As Keys
-        Dim iHotModifier, q As Integer
+        Dim iHotModifier As Integer
         Dim ex As Exception
         Dim sFile As String
         Dim files(), Commands(), sCommand As String
@@ -115,7 +115,7 @@ Public Class OptionsForm
                 If sFile.Length > 0 Then
                     ' Every entry starts checked. Unchecking it drops it when the history is
                     ' rewritten on OK.
-                    q = lstHistory.Items.Add(sFile, True)
+                    lstHistory.Items.Add(sFile, True)
                 End If
             Next
         Catch ex
@@ -142,7 +142,6 @@ Public Class OptionsForm
         Dim q, iHotModifier As Integer
         Dim hwStreamWrite As StreamWriter
         Dim ex As Exception, sEnabled As String
-        Dim sFile As String
         Dim sEnum As IEnumerator
 
         _regMain.SetValue("FontFamily", fName)
@@ -383,7 +382,7 @@ Public Class OptionsForm
     End Sub
 
     Private Sub UpdateLookAndFeelLabel()
-        lblPosition.Text = "X=" & posX.ToString & ", Y=" & posY.ToString & ", Width=" & txtBoxWidth.Text.ToString
+        lblPosition.Text = "X=" & posX.ToString & ", Y=" & posY.ToString & ", Width=" & txtBoxWidth.Text
     End Sub
 
     Private Sub txtKey_TextChanged(ByVal sender As Object, _
