@@ -111,11 +111,11 @@ Public Class OptionsForm
             ' Line feeds are removed and the text is split on carriage returns, so CRLF lines
             ' become separate entries. The empty piece after the last line is skipped below.
             Commands = srRead.ReadToEnd.Replace(vbLf, "").Split(vbCr)
-            For Each sFile In Commands
-                If sFile.Length > 0 Then
+            For Each sCommand In Commands
+                If sCommand.Length > 0 Then
                     ' Every entry starts checked. Unchecking it drops it when the history is
                     ' rewritten on OK.
-                    lstHistory.Items.Add(sFile, True)
+                    lstHistory.Items.Add(sCommand, True)
                 End If
             Next
         Catch ex
@@ -127,8 +127,8 @@ Public Class OptionsForm
 
         Try
             files = Directory.GetFiles(Application.StartupPath & "\Commands\", "*.lnk")
-            For Each sCommand In files
-                lstCmds.Items.Add(Path.GetFileNameWithoutExtension(sCommand), True)
+            For Each sFile In files
+                lstCmds.Items.Add(Path.GetFileNameWithoutExtension(sFile), True)
             Next
         Catch ex
         End Try
